@@ -1,0 +1,7 @@
+''' <summary>
+''' Stop is bracketed because it is a Visual Basic keyword.
+''' </summary>
+Public Enum ApplicationStatus
+    Play
+    [Stop]
+End Enum
