@@ -1,3 +1,4 @@
+Namespace Global
 ''' <summary>
 ''' Chat and Comment are where a pasted snippet is meant to go.
 ''' </summary>
@@ -5,3 +6,4 @@ Public Enum EditType
     Chat
     Comment
 End Enum
+End Namespace
