@@ -225,7 +225,7 @@ Public Class Form1
         End If
 
         Dim SelStart As Integer = TextBox1.SelectionStart
-        Dim StartIndex As Integer = TextBox1.GetFirstCharIndexFromLine(TextBox1.GetLineFromCharIndex(SelStart))
+        Dim StartIndex As Integer = TextBox1.GetFirstCharIndexOfCurrentLine()
         Dim IsBeforeSepChar As Boolean = False
 
         IsBeforeSepChar = False
@@ -247,16 +247,16 @@ Public Class Form1
                     List.Add(TextBox1.Lines(i))
                 End If
             Next
-            TextBox1.Lines = List.ToArray
+            TextBox1.Text = String.Join(Environment.NewLine, List)
             Texts = TextBox1.Lines
             Counter = 0
             SetNextWord(Counter)
 
             ' 途中に挿入した場合は文字列長による折り返し文字を吸収するように調整する
             TextBox1.SelectionStart = SelStart
-            ' Moves the caret past the inserted CR+LF so it stays after the same character. Only
-            ' one inserted break is allowed for.
-            TextBox1.SelectionStart += If(IsBeforeSepChar, 2, 0)
+            ' Moves the caret past the inserted line break so it stays after the same character.
+            ' Only one inserted break is allowed for.
+            TextBox1.SelectionStart += If(IsBeforeSepChar, Environment.NewLine.Length, 0)
 
             If Status.Equals(ApplicationStatus.Stop) Then
                 Status = ApplicationStatus.Play
@@ -310,7 +310,7 @@ Public Class Form1
     End Function
 
     Private Sub OnClipBoardChanged(ByVal sender As Object, ByVal e As ClipboardEventArgs)
-        Dim data As IDataObject = e.Data
+        Dim data As IDataObject = If(e.Data, New DataObject)
 
         ' Content carrying the PasteData format is our own write and leaves Status alone.
         If data.GetDataPresent(PasteDataFormat.Name) Then
