@@ -370,6 +370,10 @@ Public Class Form1
         CanEditMhsx2Clip = CType(sender, ToolStripMenuItem).Checked
     End Sub
 
+    Private Sub 終了ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 終了ToolStripMenuItem.Click
+        Close()
+    End Sub
+
     Private Sub バージョン情報ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles バージョン情報ToolStripMenuItem.Click
         MsgBox(VersionText, MsgBoxStyle.Information, "ばーじょん情報")
     End Sub
