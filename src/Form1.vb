@@ -62,6 +62,9 @@ Public Class Form1
         ' この呼び出しは、Windows フォーム デザイナで必要です。
         InitializeComponent()
         ' InitializeComponent() 呼び出しの後で初期化を追加します。
+        ' Mono's TextBox has a context menu of its own by default, which would hide
+        ' ContextMenuStrip1.
+        TextBox1.ContextMenu = Nothing
 
     End Sub
 

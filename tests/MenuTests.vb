@@ -98,6 +98,11 @@ Public Class EditMenuTests
             Assert.Equal(String.Empty, form.TextBox1.Text)
 
             form.TextBox1.Text = "world"
+            Dim corner As Point = form.TextBox1.PointToScreen(New Point(30, 30))
+            Process.Start("xdotool", String.Format("mousemove {0} {1} click 3 sleep 1 key Escape", corner.X, corner.Y))
+            Pump(500)
+            Assert.True(form.ContextMenuStrip1.Visible)
+            Pump(800)
             form.ContextMenuSelectAll.PerformClick()
             form.コピーToolStripMenuItem.PerformClick()
             Assert.Equal("world", Clipboard.GetText())
