@@ -62,6 +62,18 @@ Module Driver
     End Function
 
     ''' <summary>
+    ''' Runs a test on a new Form1, shown, and closes the form after it.
+    ''' </summary>
+    Sub WithForm1(ByVal test As Action(Of Form1))
+        Dim form As Form1 = ShowForm1()
+        Try
+            test(form)
+        Finally
+            form.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Another window takes the focus, so that Form1 is not the active form.
     ''' </summary>
     Function ShowOtherWindow() As Form

@@ -4,47 +4,41 @@ Imports System.Text
 Public Class ClipboardWatchTests
     <Fact>
     Public Sub OutsideCopyStopsButCopyMenuIsExemptOnce()
-        Dim form As Form1 = ShowForm1()
-        Try
-            form.TextBox1.Text = "one"
-            form.TextBox1.SelectAll()
-            form.コピーToolStripMenuItem.PerformClick()
-            Pump(500)
-            Assert.Equal(ApplicationStatus.Play, Status(form))
+        WithForm1(
+            Sub(form)
+                form.TextBox1.Text = "one"
+                form.TextBox1.SelectAll()
+                form.コピーToolStripMenuItem.PerformClick()
+                Pump(500)
+                Assert.Equal(ApplicationStatus.Play, Status(form))
 
-            OutsideCopy("from elsewhere")
-            Assert.Equal(ApplicationStatus.Stop, Status(form))
-        Finally
-            form.Close()
-        End Try
+                OutsideCopy("from elsewhere")
+                Assert.Equal(ApplicationStatus.Stop, Status(form))
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub EmptiedClipboardStops()
-        Dim form As Form1 = ShowForm1()
-        Try
-            form.TextBox1.Text = "one"
-            Clipboard.Clear()
-            Pump(500)
-            Assert.Equal(ApplicationStatus.Stop, Status(form))
-        Finally
-            form.Close()
-        End Try
+        WithForm1(
+            Sub(form)
+                form.TextBox1.Text = "one"
+                Clipboard.Clear()
+                Pump(500)
+                Assert.Equal(ApplicationStatus.Stop, Status(form))
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub StatusButtonTogglesPlayAndStopWithItsIcon()
-        Dim form As Form1 = ShowForm1()
-        Try
-            Dim stopIcon As Object = form.ToolStatus.Image
-            form.ToolStatus.PerformClick()
-            Assert.Equal(ApplicationStatus.Play, Status(form))
-            Assert.NotSame(stopIcon, form.ToolStatus.Image)
-            form.ToolStatus.PerformClick()
-            Assert.Equal(ApplicationStatus.Stop, Status(form))
-        Finally
-            form.Close()
-        End Try
+        WithForm1(
+            Sub(form)
+                Dim stopIcon As Object = form.ToolStatus.Image
+                form.ToolStatus.PerformClick()
+                Assert.Equal(ApplicationStatus.Play, Status(form))
+                Assert.NotSame(stopIcon, form.ToolStatus.Image)
+                form.ToolStatus.PerformClick()
+                Assert.Equal(ApplicationStatus.Stop, Status(form))
+            End Sub)
     End Sub
 End Class
 
@@ -58,79 +52,71 @@ Public Class EditorPasteTests
 
     <Fact>
     Public Sub ClipsAreReformattedUnlessTurnedOff()
-        Dim form As Form1 = ShowForm1()
-        Try
-            Assert.StartsWith("MHSX 0.123 装備ｸﾘｯﾌﾟ", PastedBy(form.貼り付けToolStripMenuItem, form, "  " & MhsxClip()))
-            Assert.StartsWith("MHSX2 装備ｸﾘｯﾌﾟ Ver1", PastedBy(form.ContextMenuPaste, form, Mhsx2Clip()))
-            Assert.Equal("plain", PastedBy(form.ContextMenuPaste, form, "plain"))
+        WithForm1(
+            Sub(form)
+                Assert.StartsWith("MHSX 0.123 装備ｸﾘｯﾌﾟ", PastedBy(form.貼り付けToolStripMenuItem, form, "  " & MhsxClip()))
+                Assert.StartsWith("MHSX2 装備ｸﾘｯﾌﾟ Ver1", PastedBy(form.ContextMenuPaste, form, Mhsx2Clip()))
+                Assert.Equal("plain", PastedBy(form.ContextMenuPaste, form, "plain"))
 
-            form.MenuEditMhsxClip.PerformClick()
-            form.MenuEditMhsx2Clip.PerformClick()
-            Assert.StartsWith("MHSX 0.123 装備クリップ", PastedBy(form.貼り付けToolStripMenuItem, form, MhsxClip()))
-            Assert.StartsWith("MHSX2 装備クリップ Ｖｅｒ１", PastedBy(form.貼り付けToolStripMenuItem, form, Mhsx2Clip()))
-        Finally
-            form.Close()
-        End Try
+                form.MenuEditMhsxClip.PerformClick()
+                form.MenuEditMhsx2Clip.PerformClick()
+                Assert.StartsWith("MHSX 0.123 装備クリップ", PastedBy(form.貼り付けToolStripMenuItem, form, MhsxClip()))
+                Assert.StartsWith("MHSX2 装備クリップ Ｖｅｒ１", PastedBy(form.貼り付けToolStripMenuItem, form, Mhsx2Clip()))
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub ClipTooShortToParseIsPastedAsItIs()
-        Dim form As Form1 = ShowForm1()
-        Try
-            Assert.Equal("MHSX2 装備クリップ", PastedBy(form.貼り付けToolStripMenuItem, form, "MHSX2 装備クリップ"))
-        Finally
-            form.Close()
-        End Try
+        WithForm1(
+            Sub(form)
+                Assert.Equal("MHSX2 装備クリップ", PastedBy(form.貼り付けToolStripMenuItem, form, "MHSX2 装備クリップ"))
+            End Sub)
     End Sub
 End Class
 
 Public Class EditMenuTests
     <Fact>
     Public Sub CutCopyAndSelectAllFromBothMenus()
-        Dim form As Form1 = ShowForm1()
-        Try
-            form.TextBox1.Text = "hello"
-            form.すべて選択ToolStripMenuItem.PerformClick()
-            Assert.Equal(5, form.TextBox1.SelectionLength)
-            form.ContextMenuCopy.PerformClick()
-            Assert.Equal("hello", Clipboard.GetText())
-            form.切り取りToolStripMenuItem.PerformClick()
-            Assert.Equal(String.Empty, form.TextBox1.Text)
+        WithForm1(
+            Sub(form)
+                form.TextBox1.Text = "hello"
+                form.すべて選択ToolStripMenuItem.PerformClick()
+                Assert.Equal(5, form.TextBox1.SelectionLength)
+                form.ContextMenuCopy.PerformClick()
+                Assert.Equal("hello", Clipboard.GetText())
+                form.切り取りToolStripMenuItem.PerformClick()
+                Assert.Equal(String.Empty, form.TextBox1.Text)
 
-            form.TextBox1.Text = "world"
-            Dim corner As Point = form.TextBox1.PointToScreen(New Point(30, 30))
-            Process.Start("xdotool", String.Format("mousemove {0} {1} click 3 sleep 1 key Escape", corner.X, corner.Y))
-            Pump(500)
-            Assert.True(form.ContextMenuStrip1.Visible)
-            Pump(800)
-            form.ContextMenuSelectAll.PerformClick()
-            form.コピーToolStripMenuItem.PerformClick()
-            Assert.Equal("world", Clipboard.GetText())
-            form.ContextMenuCut.PerformClick()
-            Assert.Equal(String.Empty, form.TextBox1.Text)
-            Assert.Equal("world", Clipboard.GetText())
-        Finally
-            form.Close()
-        End Try
+                form.TextBox1.Text = "world"
+                Dim corner As Point = form.TextBox1.PointToScreen(New Point(30, 30))
+                Process.Start("xdotool", String.Format("mousemove {0} {1} click 3 sleep 1 key Escape", corner.X, corner.Y))
+                Pump(500)
+                Assert.True(form.ContextMenuStrip1.Visible)
+                Pump(800)
+                form.ContextMenuSelectAll.PerformClick()
+                form.コピーToolStripMenuItem.PerformClick()
+                Assert.Equal("world", Clipboard.GetText())
+                form.ContextMenuCut.PerformClick()
+                Assert.Equal(String.Empty, form.TextBox1.Text)
+                Assert.Equal("world", Clipboard.GetText())
+            End Sub)
     End Sub
 End Class
 
 Public Class FileMenuTests
     <Fact>
     Public Sub NewEmptiesEditorLabelsAndQueue()
-        Dim form As Form1 = ShowForm1()
-        Try
-            For Each item As ToolStripItem In {form.MenuNew, form.ToolNew}
-                form.TextBox1.Text = "one"
-                item.PerformClick()
-                Assert.Equal(String.Empty, form.TextBox1.Text)
-                Assert.Equal(String.Empty, form.Label2.Text)
-                Assert.Null(Field(form, "Texts"))
-                Assert.Equal(ApplicationStatus.Stop, Status(form))
-            Next
-        Finally
-            form.Close()
-        End Try
+        WithForm1(
+            Sub(form)
+                For Each item As ToolStripItem In {form.MenuNew, form.ToolNew}
+                    form.TextBox1.Text = "one"
+                    item.PerformClick()
+                    Assert.Equal(String.Empty, form.TextBox1.Text)
+                    Assert.Equal(String.Empty, form.Label2.Text)
+                    Assert.Null(Field(form, "Texts"))
+                    Assert.Equal(ApplicationStatus.Stop, Status(form))
+                Next
+            End Sub)
     End Sub
 
     ''' <summary>
