@@ -423,9 +423,11 @@ Public Class Form1
 
     Private Sub CopyText()
         ' Set before copying so the clipboard notification caused by this copy does not stop
-        ' pasting.
-        MineCopy = True
-        TextBox1.Copy()
+        ' pasting. With no selection nothing is copied and no notification would clear it.
+        If TextBox1.SelectionLength > 0 Then
+            MineCopy = True
+            TextBox1.Copy()
+        End If
     End Sub
 
     Private Sub PasteText()
