@@ -90,7 +90,7 @@ Public Class Form1
         Label3.Text = String.Empty
     End Sub
 
-    Private Sub KeyTest(ByVal sender As Object, ByVal e As HongliangSoft.Utilities.Gui.KeyboardHookedEventArgs) Handles kh.KeyboardHooked
+    Private Sub kh_KeyboardHooked(ByVal sender As Object, ByVal e As HongliangSoft.Utilities.Gui.KeyboardHookedEventArgs) Handles kh.KeyboardHooked
         If e.KeyCode = Keys.LControlKey OrElse e.KeyCode = Keys.RControlKey Then
             Select Case e.UpDown
                 Case KeyboardUpDown.Up
@@ -147,9 +147,8 @@ Public Class Form1
                 Exit Sub
             End If
 
-            Dim Word As String = String.Empty
             ' An empty line is sent as one space. DataObject.SetText rejects an empty string.
-            Word = If(Texts(Counter).Equals(String.Empty), " ", Texts(Counter))
+            Dim Word As String = If(Texts(Counter).Equals(String.Empty), " ", Texts(Counter))
 
             ' Joins the current line, run through PadRightWithSpace with the line limit, to the
             ' next one. Counter moves an extra step so both lines are used up by this paste.
@@ -231,7 +230,6 @@ Public Class Form1
         Dim StartIndex As Integer = TextBox1.GetFirstCharIndexOfCurrentLine()
         Dim IsBeforeSepChar As Boolean = False
 
-        IsBeforeSepChar = False
         If StartIndex < SelStart Then
             ' True when the caret's line holds more than the limit before the caret. A line break
             ' will then be inserted ahead of the caret.
@@ -451,9 +449,8 @@ Public Class Form1
     End Sub
 
     Public Function GetClipboard() As String
-        Dim data As IDataObject
+        Dim data As IDataObject = Clipboard.GetDataObject()
         Dim ret As String = String.Empty
-        data = Clipboard.GetDataObject()
         If data.GetDataPresent(DataFormats.Text) Then
             ret = CStr(data.GetData(DataFormats.Text))
         End If
@@ -462,18 +459,12 @@ Public Class Form1
     End Function
 
     Private Function IsMhsxClip(ByVal str As String) As Boolean
-        Dim ret As Boolean = False
         ' Matches the header with a three-digit version number after "0.".
-        ret = System.Text.RegularExpressions.Regex.IsMatch(str, "^MHSX 0\.[0-9]{3} 装備クリップ")
-
-        Return ret
+        Return System.Text.RegularExpressions.Regex.IsMatch(str, "^MHSX 0\.[0-9]{3} 装備クリップ")
     End Function
 
     Private Function IsMhsx2Clip(ByVal str As String) As Boolean
-        Dim ret As Boolean = False
-        ret = str.StartsWith("MHSX2 装備クリップ")
-
-        Return ret
+        Return str.StartsWith("MHSX2 装備クリップ")
     End Function
 
     Private Sub ChangeEditType(ByVal sender As Object)
@@ -498,7 +489,7 @@ Public Class Form1
 
     Private Sub OpenFile()
         ' The fav folder lives beside the executable and is created when missing.
-        Dim favdir As String = My.Application.Info.DirectoryPath.ToString & "\" & FavoritesDirName
+        Dim favdir As String = My.Application.Info.DirectoryPath & "\" & FavoritesDirName
         Dim di As New System.IO.DirectoryInfo(favdir)
         If Not di.Exists Then
             MkDir(favdir)
@@ -515,7 +506,7 @@ Public Class Form1
     End Sub
 
     Private Sub SaveFile()
-        Dim favdir As String = My.Application.Info.DirectoryPath.ToString & "\" & FavoritesDirName
+        Dim favdir As String = My.Application.Info.DirectoryPath & "\" & FavoritesDirName
         Dim di As New System.IO.DirectoryInfo(favdir)
         If Not di.Exists Then
             MkDir(favdir)
