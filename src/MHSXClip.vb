@@ -24,13 +24,11 @@ Public Class MHSXClip
     Public Overrides Function ToString() As String
         Dim me_str As String = String.Empty
 
-        Dim src As String = _lines
-        If Not src.Equals(String.Empty) Then
+        If Not _lines.Equals(String.Empty) Then
             Dim separated As String()
-            Dim line As String = src
             ' Narrowing must come first: the replacement keys use half-width parentheses, and the
             ' SP regex in IfSpEquip matches only half-width katakana.
-            line = ToNarrow(src)
+            Dim line As String = ToNarrow(_lines)
 
             'ステータス行の置換
             Dim repls = {New String() {"【勝ち猫】(劣)", "[勝-]"}, _
@@ -67,22 +65,22 @@ Public Class MHSXClip
 
             ' Collapses runs of spaces and drops the space after commas, so each column is exactly
             ' one token.
-            Dim ToNarrowString = Function(str As String)
-                                     Return _
-                                         Regex.Replace(str, " +", " ") _
-                                             .Replace(", ", ",") _
-                                             .Split(" ")
-                                 End Function
+            Dim SplitColumns = Function(str As String)
+                                   Return _
+                                       Regex.Replace(str, " +", " ") _
+                                           .Replace(", ", ",") _
+                                           .Split(" ")
+                               End Function
 
             '武器スロ情報
-            Dim ws As String() = ToNarrowString(separated(2))
+            Dim ws As String() = SplitColumns(separated(2))
             ' The weapon row has no value column, so column 1 stays empty and columns 2 and 3 are
             ' optional.
             newLine(0) = New String() {ws(0), "", If(ws.Length > 1, ws(1), ""), If(ws.Length > 2, ws(2), "")}
 
             '頭・体・腕・腰・脚
             For j As Integer = 3 To 7
-                ws = ToNarrowString(separated(j))
+                ws = SplitColumns(separated(j))
                 newLine(j - 2) = IfSpEquip(ws)
             Next
 
@@ -110,8 +108,7 @@ Public Class MHSXClip
             separated(9) = ws(0) & " " & ws(1) & vbCrLf & _
                            ws(2) & " " & ws(3) & " " & ws(4) & " " & ws(5) & " " & ws(6)
 
-            line = Join(separated, vbCrLf)
-            me_str = line
+            me_str = Join(separated, vbCrLf)
 
         End If
 
@@ -127,7 +124,7 @@ Public Class MHSXClip
     ''' Columns: name padded to maxLength bytes, value right-aligned to 3 characters, marker padded
     ''' to 3 bytes, then the rest. The final Trim drops padding when later columns are absent.
     ''' </summary>
-    Private Function getFormatedLine(ByVal strs As String(), ByVal maxLength As String) As String
+    Private Function getFormatedLine(ByVal strs As String(), ByVal maxLength As Integer) As String
         Dim me_str As String = String.Empty
         If strs Is Nothing Then Return me_str.Trim()
 
@@ -188,7 +185,6 @@ Public Class MHSXClip
         Dim be As System.Text.Encoding = System.Text.Encoding.GetEncoding("Shift_JIS")
         Dim spaces As Integer = len - be.GetByteCount(str)
         str &= New String(" ", spaces)
-        be = Nothing
         Return str
     End Function
 
