@@ -219,7 +219,6 @@ Public Class MHSX2Clip
             Return String.Empty
         End If
 
-        Dim result As String = String.Empty
         Dim jewelNames As New List(Of String)
         For Each jwl As Jewel In prt.AttachedJewels
             jewelNames.Add(jwl.NarrowName)
@@ -232,7 +231,6 @@ Public Class MHSX2Clip
             Return String.Empty
         End If
 
-        Dim result As String = String.Empty
         ' Repeated names collapse to "name*count", so three identical jewels give "name*3". "珠" is
         ' then stripped from every name to save bytes.
         Dim summary As New Dictionary(Of String, Integer)
@@ -270,7 +268,6 @@ Public Class MHSX2Clip
         Dim first As Boolean = True
         Dim skillStrs As New List(Of String)
 
-        first = True
         Dim currentByteCount As Integer
         With Me
             '１つ目を入れる
@@ -390,19 +387,19 @@ Public Class MHSX2Clip
         Dim result As String = str
         ' Order matters: the full "(劣)" forms must be replaced before 【, 】 and the bare names, or
         ' they would no longer match.
-        Dim args As String()() = {New String() {"【勝ち猫】(劣)", "[勝-]"}, _
-                                  New String() {"【負け犬】(劣)", "[負-]"}, _
-                                  New String() {"【", "["}, _
-                                  New String() {"】", "]"}, _
-                                  New String() {"※", "*"}, _
-                                  New String() {"勝ち猫", "勝"}, _
-                                  New String() {"負け犬", "負"}, _
-                                  New String() {"●", "o"}, _
-                                  New String() {"■", "*"}, _
-                                  New String() {"○", "-"}, _
-                                  New String() {"□", "="}}
-        For Each args1 As String() In args
-            result = result.Replace(args1(0), args1(1))
+        Dim repls As String()() = {New String() {"【勝ち猫】(劣)", "[勝-]"}, _
+                                   New String() {"【負け犬】(劣)", "[負-]"}, _
+                                   New String() {"【", "["}, _
+                                   New String() {"】", "]"}, _
+                                   New String() {"※", "*"}, _
+                                   New String() {"勝ち猫", "勝"}, _
+                                   New String() {"負け犬", "負"}, _
+                                   New String() {"●", "o"}, _
+                                   New String() {"■", "*"}, _
+                                   New String() {"○", "-"}, _
+                                   New String() {"□", "="}}
+        For Each repl As String() In repls
+            result = result.Replace(repl(0), repl(1))
         Next
         Return result
     End Function
