@@ -75,7 +75,7 @@ Friend Class ClipboardViewer
     ''' </summary>
     Friend Sub OnHandleDestroyed(ByVal sender As Object, ByVal e As EventArgs)
         ' Restore the chain after this form kills its handle.
-        Dim result As Boolean = (CInt(ChangeClipboardChain(Me.Handle, NextHandle)) <> 0)
+        ChangeClipboardChain(Me.Handle, NextHandle)
 
         ' Get rid of the handle.
         Me.ReleaseHandle()
@@ -90,7 +90,7 @@ Friend Class ClipboardViewer
                                             New ClipboardEventArgs(Clipboard.GetDataObject))
 
                 ' Zero means this window is last in the chain.
-                If CInt(NextHandle) <> 0 Then
+                If NextHandle <> IntPtr.Zero Then
                     SendMessage(NextHandle, msg.Msg, msg.WParam, msg.LParam)
                 End If
 
